@@ -1,0 +1,269 @@
+using System;
+using System.Diagnostics;
+using System.Drawing;
+using System.IO;
+using System.Net;
+using System.Threading;
+using System.Windows.Forms;
+using Microsoft.VisualBasic;
+using Microsoft.VisualBasic.CompilerServices;
+using ProLoad.My;
+using UpdateLibary_2_0;
+
+namespace ProLoad
+{
+    [DesignerGenerated()]
+    public partial class subform2 : Form
+    {
+        public subform2()
+        {
+            Load += subform2_Load;
+            InitializeComponent();
+        }
+
+        private Panel _Panel1;
+
+        private Label _Label1;
+
+        private Label _Label2;
+
+        private Button _Button5;
+
+        private System.Windows.Forms.Timer _Timer1;
+
+        private Button _Button3;
+
+        private Panel _Panel2;
+
+        private Label _Labelversion;
+
+        private Button _Button6;
+
+        private Button _Button1;
+
+        private PictureBox _PictureBox1;
+
+        private Button _Button2;
+
+        private Point mouseOffset;
+
+        private string statusText;
+
+        private void Me_MouseDown(object sender, MouseEventArgs e)
+        {
+            mouseOffset = new(0 - e.X, 0 - e.Y);
+        }
+
+        private void Me_MouseMove(object sender, MouseEventArgs e)
+        {
+            if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(e.Button, MouseButtons.Left, false)))
+            {
+                var mousePos = Control.MousePosition;
+                mousePos.Offset(mouseOffset.X, mouseOffset.Y);
+                Location = mousePos;
+            }
+        }
+
+        private void subform2_Load(object sender, EventArgs e)
+        {
+            Timer1.Start();
+            Thread thread = new(checkFiles_onLoad);
+            thread.Start();
+        }
+
+        // Check App data on Form load
+        public void checkFiles_onLoad()
+        {
+            int allfilesavailable = 0;
+            statusText = "Status: Checking all files...";
+            Thread.Sleep(1000);
+            try
+            {
+                if (File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\UpdateLibary 2_0.dll"))
+                {
+                    allfilesavailable = checked((int)Math.Round(allfilesavailable + 1d));
+                    statusText = "Status: UpdateLibary found.";
+                    Thread.Sleep(800);
+                }
+
+                if (File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\Newtonsoft.Json.dll"))
+                {
+
+                    allfilesavailable = checked((int)Math.Round(allfilesavailable + 1d));
+                    statusText = "Status: Newtonsoft found.";
+                    Thread.Sleep(800);
+                }
+
+                if (File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\libvideo.dll"))
+                {
+
+                    allfilesavailable = checked((int)Math.Round(allfilesavailable + 1d));
+                    statusText = "Status: libvideo found.";
+                    Thread.Sleep(800);
+                }
+
+                if (File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\ffmpeg.exe"))
+                {
+
+                    allfilesavailable = checked((int)Math.Round(allfilesavailable + 1d));
+                    statusText = "Status: ffmpeg found.";
+                    Thread.Sleep(800);
+                }
+
+                if (File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\DiscordRPC.dll"))
+                {
+
+                    allfilesavailable = checked((int)Math.Round(allfilesavailable + 1d));
+                    statusText = "Status: DiscordRPC found.";
+                    Thread.Sleep(800);
+                }
+
+                statusText = "Status: " + Conversions.ToString(allfilesavailable) + " of 5 Files available. Perfect!";
+                fouroffour(allfilesavailable, 5);
+            }
+            catch (Exception ex)
+            {
+                ProjectData.SetProjectError(ex);
+                var error = ex;
+                statusText = "Status: There is a fucking ERROR - Start again as Admin";
+                ProjectData.ClearProjectError();
+            }
+        }
+
+        private void fouroffour(int numberfound, int numbertotal)
+        {
+            if (numberfound < numbertotal)
+            {
+                _ = Interaction.MsgBox("Missing File(s)!", MsgBoxStyle.Exclamation);
+            }
+        }
+
+        public void setLabelText(string stringValue)
+        {
+            BeginInvoke((Action)delegate
+            {
+                Label2.Text = stringValue;
+            });
+        }
+
+        // Check UpdateLibary version on Github
+        private object DownloadNewVersions()
+        {
+            ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12;
+            object result = default;
+
+            // Download Libvideo and FFmpeg if missing
+            if (Operators.CompareString(Button5.Text, "Download FFmpeg", false) == 0)
+            {
+                downloadffmpeg();
+                Button5.Text = "Download";
+            }
+            else
+            {
+                try
+                {
+                    setLabelText("Status: Search for libvideo.dll ...");
+                    WebClient wc = new();
+                    string path = Environment.CurrentDirectory;
+                    Thread.Sleep(1000);
+                    setLabelText("Status: Delete old libvideo.dll ...");
+                    Thread.Sleep(1000);
+                    File.Delete(path + @"\libvideo.dll");
+                    Console.WriteLine(path);
+                    Thread.Sleep(1000);
+                    setLabelText("Status: Download new libvideo.dll ...");
+                    wc.DownloadFile("https://github.com/exampledev/ProLoader/raw/master/ProLoader/libvideo.dll", path + @"\libvideo.dll");
+                    Thread.Sleep(2000);
+                    setLabelText("Status: Download new DiscordRPC.dll failed");
+                    Thread.Sleep(2000);
+                    setLabelText("Status: Done.");
+                }
+                catch (Exception ex)
+                {
+                    ProjectData.SetProjectError(ex);
+                    var error = ex;
+                    Interaction.MsgBox(error.Message, MsgBoxStyle.Critical);
+                    ProjectData.ClearProjectError();
+                }
+
+                string availableVer = Conversions.ToString(MyProject.Application.Info.Version.Major) + "." + Conversions.ToString(MyProject.Application.Info.Version.Minor);
+                new Class1();
+                if (Operators.ConditionalCompareObjectEqual(Class1.UpdateURL("https://raw.githubusercontent.com/exampledev/ProLoader/master/version.txt", availableVer, My.Resources.Resources.changelog), true, false))
+                {
+                    setLabelText("Status: New Version aviable!");
+                    Interaction.MsgBox((Class1.changeLog()).ToString(), MsgBoxStyle.Information, "Whats new in the next version");
+
+                    if (MessageBox.Show("Update aviable! Do you want to Download?", "Updater", MessageBoxButtons.YesNo) == DialogResult.Yes)
+                    {
+                        WebClient client = new WebClient();
+                        string theVersion = client.DownloadString("https://raw.githubusercontent.com/exampledev/ProLoader/master/version.txt");
+                        client.DownloadFile("https://github.com/exampledev/ProLoader/archive/" + theVersion + ".zip", Path.GetDirectoryName(Application.ExecutablePath) + @"\" + Conversions.ToString(DateTime.Now.Millisecond) + ".zip");
+                        Interaction.MsgBox("File was saved as " + Path.GetDirectoryName(Application.ExecutablePath) + @"\" + theVersion + ".zip");
+                    }
+                }
+                else
+                {
+                    setLabelText("Status: You already have the latest version");
+                }
+            }
+
+            return result;
+        }
+
+        private void Button5_Click(object sender, EventArgs e)
+        {
+            My.MySettingsProperty.Settings.statNewVer = "Status:";
+            Thread thread = new(() =>
+         {
+             DownloadNewVersions();
+         });
+            thread.Start();
+        }
+
+        private void Timer1_Tick(object sender, EventArgs e)
+        {
+            Label2.Text = statusText;
+        }
+
+        void downloadffmpeg()
+        {
+
+            // Download ffmpeg
+            if (!File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\ffmpeg.exe"))
+            {
+                var ffmpegcl = new WebClient();
+                try
+                {
+                    string ffmpgurl = "https://onedrive.live.com/download.aspx?cid=YOUR_CID&authKey=YOUR_AUTH_KEY&resid=YOUR_RESOURCE_ID&ithint=%2Eexe";        // filelink
+
+                    ffmpegcl.DownloadFile(ffmpgurl, Path.GetDirectoryName(Application.ExecutablePath) + @"\ffmpeg.exe");
+                }
+                catch (Exception ex)
+                {
+                    ProjectData.SetProjectError(ex);
+                    var error = ex;
+                    My.MyProject.Forms.subform3.Labelstat.Text = "Status: Missing FFmpeg.exe - Please Install it";
+                    Label2.Text = "Status: Missing FFmpeg.exe - Please Install it";
+                    ProjectData.ClearProjectError();
+                }
+            }
+        }
+
+        void downloade(object sender, DownloadProgressChangedEventArgs e)
+        {
+            string recieved = Conversions.ToString(e.BytesReceived / 1024d / 1024d) + " MB / " + Conversions.ToString(e.TotalBytesToReceive / 1024d / 1024d);
+            string percent = Conversions.ToString(e.ProgressPercentage) + "%";
+            Label2.Text = "Status: Downloading... " + recieved + " - " + percent;
+        }
+
+        private void Button3_Click(object sender, EventArgs e)
+        {
+            Close();
+        }
+
+        private void Button2_Click(object sender, EventArgs e)
+        {
+            Process.Start(My.MyProject.Computer.FileSystem.CurrentDirectory);
+        }
+    }
+}
