@@ -1,0 +1,129 @@
+using System.IO;
+using System.Linq;
+using Microsoft.VisualBasic.FileIO;
+using ProLoad.My;
+using Xunit;
+
+namespace ProLoad.Tests
+{
+    public class MainWindowTests
+    {
+        private static Form1 Open(Ui ui)
+        {
+            Form1 form = new Form1();
+            form.Show();
+            ui.Pump(300);
+            return form;
+        }
+
+        [Fact]
+        public void J1_StartShowsVersionSavedPathAndFindsFfmpeg()
+        {
+            MySettingsProperty.Settings.url = "/music/last.mp3";
+            MySettingsProperty.Settings.Save();
+            MySettingsProperty.Settings.url = "";
+            MySettingsProperty.Settings.Reload();
+            using (Ui ui = new Ui())
+            using (Form1 form = Open(ui))
+            {
+                Assert.Equal("2.5", form.Labelversion.Text);
+                Assert.Equal("/music/last.mp3", form.TextBox2.Text);
+                Assert.DoesNotContain("Missing FFmpeg.exe", form.Labelstat.Text);
+                Assert.True(MySettingsProperty.Settings.dscpresence);
+                Assert.Empty(ui.Messages);
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void J2_LookUpShowsTitleHalvesLongOnesAndRejectsUnknownLinks()
+        {
+            using (Ui ui = new Ui())
+            using (Form1 form = Open(ui))
+            {
+                form.TextBox1.Text = Videos.Short;
+                Assert.Equal("Video: Test Song ...", form.Labelvid.Text);
+                Assert.True(form.Button7.Enabled);
+
+                form.TextBox1.Text = Videos.Long;
+                Assert.Equal("Video: " + Videos.LongTitle.Substring(0, 31) + " ...", form.Labelvid.Text);
+
+                form.TextBox1.Text = Videos.Unknown;
+                Assert.Equal("Video: Not found", form.Labelvid.Text);
+                Assert.False(form.Button7.Enabled);
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void J4_DownloadAsksForLinkAndPathThenConvertsAtChosenQuality()
+        {
+            string mp3 = Path.Combine(Videos.Scratch, "medium.mp3");
+            string desktop = SpecialDirectories.Desktop;
+            int left = Directory.GetFiles(desktop, "File-*.mp4").Length;
+            using (Ui ui = new Ui())
+            using (Form1 form = Open(ui))
+            {
+                form.TextBox2.Text = "";
+                form.Button7.PerformClick();
+                Assert.Equal("Status: Please enter a URL!", form.Labelstat.Text);
+
+                form.TextBox1.Text = Videos.Short;
+                form.Button7.PerformClick();
+                Assert.Equal("Status: Please enter a Path!", form.Labelstat.Text);
+
+                form.TextBox2.Text = mp3;
+                form.SaveFileDialog1.FileName = mp3;
+                form.rbLow.Checked = true;
+                form.Button7.PerformClick();
+                Assert.True(ui.Until(() => form.Labelstat.Text == "Status: Download complete!"), form.Labelstat.Text);
+                Assert.True(ui.Until(() => Videos.BitRate(mp3) == "128000"));
+                Assert.Equal(left, Directory.GetFiles(desktop, "File-*.mp4").Length);
+                Assert.Equal(mp3, MySettingsProperty.Settings.url);
+                Assert.Empty(ui.Messages);
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void J5_CloseButtonClosesButAsksFirstWhileDownloading()
+        {
+            using (Ui ui = new Ui())
+            using (Form1 form = Open(ui))
+            {
+                MySettingsProperty.Settings.download = true;
+                form.Button3.PerformClick();
+                ui.Pump(300);
+                MySettingsProperty.Settings.download = false;
+                Assert.Equal(new[] { "Do you want cancel the download?" }, ui.Messages);
+                Assert.False(form.IsDisposed);
+
+                form.Button3.PerformClick();
+                ui.Pump(100);
+                Assert.True(form.IsDisposed);
+                Assert.False(MySettingsProperty.Settings.dscpresence);
+            }
+        }
+
+        [Fact]
+        public void J7_UpdateOpensTheUpdatesWindowAgainAfterItClosed()
+        {
+            using (Ui ui = new Ui())
+            using (Form1 form = Open(ui))
+            {
+                form.Button6.PerformClick();
+                subform2 first = MyProject.Forms.subform2;
+                Assert.True(first.Visible);
+                first.Button3.PerformClick();
+                ui.Pump(100);
+                Assert.True(first.IsDisposed);
+
+                form.Button6.PerformClick();
+                Assert.NotSame(first, MyProject.Forms.subform2);
+                Assert.True(MyProject.Forms.subform2.Visible);
+                MyProject.Forms.subform2.Close();
+                form.Close();
+            }
+        }
+    }
+}
