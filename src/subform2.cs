@@ -140,6 +140,7 @@ namespace ProLoad
 
         public void setLabelText(string stringValue)
         {
+            statusText = stringValue;
             BeginInvoke((Action)delegate
             {
                 Label2.Text = stringValue;
