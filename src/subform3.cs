@@ -593,11 +593,10 @@ namespace ProLoad
                 try
                 {
                     string linec = sr.ReadLine();
-                    int v;
-                    for (v = 0; v < linec.Length; v++)
+                    while (linec != null)
                     {
-                        var _ = linec[v];
-                        ListBox1.Items.Add(sr.ReadLine());
+                        ListBox1.Items.Add(linec);
+                        linec = sr.ReadLine();
                     }
                     sr.Close();
                 }

@@ -1,0 +1,70 @@
+using System.IO;
+using System.Linq;
+using ProLoad.My;
+using Xunit;
+
+namespace ProLoad.Tests
+{
+    public class ListWindowTests
+    {
+        private static subform3 Open(Ui ui)
+        {
+            subform3 form = MyProject.Forms.subform3;
+            form.Show();
+            ui.Pump(300);
+            return form;
+        }
+
+        [Fact]
+        public void J14_LookUpFollowsItsOwnLabelRules()
+        {
+            using (Ui ui = new Ui())
+            using (subform3 form = Open(ui))
+            {
+                form.TextBox1.Text = Videos.Long;
+                Assert.Equal("Video: " + Videos.LongTitle.Substring(0, 31) + " ...", form.Labelvid88.Text);
+                Assert.True(form.Button1.Enabled);
+
+                form.TextBox1.Text = Videos.Unknown;
+                Assert.Equal("Video: Not found", form.Labelvid88.Text);
+                Assert.False(form.Button1.Enabled);
+            }
+        }
+
+        [Fact]
+        public void J15_DownloadConvertsAtHighQualityToThePath()
+        {
+            string mp3 = Path.Combine(Videos.Scratch, "high.mp3");
+            using (Ui ui = new Ui())
+            using (subform3 form = Open(ui))
+            {
+                form.TextBox1.Text = Videos.Short;
+                form.TextBox2.Text = mp3;
+                form.Button1.PerformClick();
+                Assert.True(ui.Until(() => form.Labelstat.Text == "Status: Download complete!"), form.Labelstat.Text);
+                Assert.True(ui.Until(() => Videos.BitRate(mp3) == "320000"));
+                Assert.Empty(ui.Messages);
+            }
+        }
+
+        [Fact]
+        public void J17_ListDownloadsEveryLinkFromTheFirstAndReportsTheOneThatFails()
+        {
+            string list = Path.Combine(Videos.Scratch, "YouTubeList.txt");
+            File.WriteAllLines(list, new[] { Videos.Short, Videos.Unknown, Videos.Second });
+            using (Ui ui = new Ui { FileToOpen = list })
+            using (subform3 form = Open(ui))
+            {
+                form.Button3.PerformClick();
+                Assert.Equal(new[] { Videos.Short, Videos.Unknown, Videos.Second }, form.ListBox1.Items.Cast<string>());
+                Assert.Equal(2, ui.Messages.Count);
+                Assert.StartsWith("Error with \"" + Videos.Unknown + "\"", ui.Messages[0]);
+                string folder = ui.Messages[1].Split('"')[1];
+                Assert.StartsWith("List-", folder);
+                Assert.True(ui.Until(() => Directory.GetFiles(folder).Length == 2 && Videos.BitRate(Path.Combine(folder, "Second Song.mp3")) == "224000"));
+                Assert.True(File.Exists(Path.Combine(folder, "Test Song.mp3")));
+                Directory.Delete(folder, true);
+            }
+        }
+    }
+}
