@@ -198,7 +198,7 @@ namespace ProLoad
                     {
                         WebClient client = new WebClient();
                         string theVersion = client.DownloadString("https://raw.githubusercontent.com/exampledev/ProLoader/master/version.txt");
-                        client.DownloadFile("https://github.com/exampledev/ProLoader/archive/" + theVersion + ".zip", Path.GetDirectoryName(Application.ExecutablePath) + @"\" + Conversions.ToString(DateTime.Now.Millisecond) + ".zip");
+                        client.DownloadFile("https://github.com/exampledev/ProLoader/archive/" + theVersion + ".zip", Path.GetDirectoryName(Application.ExecutablePath) + @"\" + theVersion + ".zip");
                         Interaction.MsgBox("File was saved as " + Path.GetDirectoryName(Application.ExecutablePath) + @"\" + theVersion + ".zip");
                     }
                 }

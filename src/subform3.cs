@@ -480,7 +480,7 @@ namespace ProLoad
                     Console.WriteLine(str);
                 }
 
-                string sorce = null;
+                string sorce = Ytvid.Title;
                 if (str > 30)
                 {
                     sorce = Ytvid.Title.Substring(0, checked((int)Math.Round(str / 2.0d)));

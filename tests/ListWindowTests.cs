@@ -21,6 +21,10 @@ namespace ProLoad.Tests
             using (Ui ui = new Ui())
             using (subform3 form = Open(ui))
             {
+                form.TextBox1.Text = Videos.Short;
+                Assert.Equal("Video: Test Song ...", form.Labelvid88.Text);
+                Assert.Equal(" Test Song ...", form.SaveFileDialog1.FileName);
+
                 form.TextBox1.Text = Videos.Long;
                 Assert.Equal("Video: " + Videos.LongTitle.Substring(0, 31) + " ...", form.Labelvid88.Text);
                 Assert.True(form.Button1.Enabled);
