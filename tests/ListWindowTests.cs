@@ -1,5 +1,9 @@
 using System.IO;
 using System.Linq;
+using System.Net;
+using System.Net.Sockets;
+using System.Text;
+using System.Threading.Tasks;
 using ProLoad.My;
 using Xunit;
 
@@ -52,6 +56,18 @@ namespace ProLoad.Tests
         }
 
         [Fact]
+        public void J16_SaveDialogPutsTheChosenFileIntoThePathBox()
+        {
+            string mp3 = Path.Combine(Videos.Scratch, "chosen-list.mp3");
+            using (Ui ui = new Ui { FileToOpen = mp3 })
+            using (subform3 form = Open(ui))
+            {
+                form.Button2.PerformClick();
+                Assert.Equal(mp3, form.TextBox2.Text);
+            }
+        }
+
+        [Fact]
         public void J17_ListDownloadsEveryLinkFromTheFirstAndReportsTheOneThatFails()
         {
             string list = Path.Combine(Videos.Scratch, "YouTubeList.txt");
@@ -68,6 +84,57 @@ namespace ProLoad.Tests
                 Assert.True(ui.Until(() => Directory.GetFiles(folder).Length == 2 && Videos.BitRate(Path.Combine(folder, "Second Song.mp3")) == "224000"));
                 Assert.True(File.Exists(Path.Combine(folder, "Test Song.mp3")));
                 Directory.Delete(folder, true);
+            }
+        }
+
+        [Fact]
+        public void J18_FileSavesWhatTheLinkServesOrShowsTheServersError()
+        {
+            TcpListener free = new TcpListener(IPAddress.Loopback, 0);
+            free.Start();
+            string site = "http://127.0.0.1:" + ((IPEndPoint)free.LocalEndpoint).Port + "/";
+            free.Stop();
+            HttpListener server = new HttpListener();
+            server.Prefixes.Add(site);
+            server.Start();
+            Task.Run(() =>
+            {
+                while (server.IsListening)
+                {
+                    HttpListenerContext context = server.GetContext();
+                    byte[] body = Encoding.UTF8.GetBytes("served file");
+                    if (context.Request.Url.AbsolutePath == "/file.mp3")
+                    {
+                        context.Response.OutputStream.Write(body, 0, body.Length);
+                    }
+                    else
+                    {
+                        context.Response.StatusCode = 404;
+                    }
+                    context.Response.Close();
+                }
+            });
+            string saved = Path.Combine(Videos.Scratch, "file.mp3");
+            try
+            {
+                using (Ui ui = new Ui { TextToEnter = site + "file.mp3", FileToOpen = saved })
+                using (subform3 form = Open(ui))
+                {
+                    form.Button4.Visible = true;
+                    form.Button4.PerformClick();
+                    Assert.Equal("Status: Download success!", form.Labelstat.Text);
+                    Assert.Equal("served file", File.ReadAllText(saved));
+
+                    ui.TextToEnter = site + "missing.mp3";
+                    ui.FileToOpen = Path.Combine(Videos.Scratch, "missing.mp3");
+                    form.Button4.PerformClick();
+                    Assert.StartsWith("Status: ", form.Labelstat.Text);
+                    Assert.Contains("404", form.Labelstat.Text);
+                }
+            }
+            finally
+            {
+                server.Close();
             }
         }
     }

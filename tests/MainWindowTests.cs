@@ -1,5 +1,8 @@
+using System.Drawing;
 using System.IO;
 using System.Linq;
+using System.Reflection;
+using System.Windows.Forms;
 using Microsoft.VisualBasic.FileIO;
 using ProLoad.My;
 using Xunit;
@@ -56,6 +59,19 @@ namespace ProLoad.Tests
         }
 
         [Fact]
+        public void J3_SaveDialogPutsTheChosenFileIntoThePathBox()
+        {
+            string mp3 = Path.Combine(Videos.Scratch, "chosen.mp3");
+            using (Ui ui = new Ui { FileToOpen = mp3 })
+            using (Form1 form = Open(ui))
+            {
+                form.Button8.PerformClick();
+                Assert.Equal(mp3, form.TextBox2.Text);
+                form.Close();
+            }
+        }
+
+        [Fact]
         public void J4_DownloadAsksForLinkAndPathThenConvertsAtChosenQuality()
         {
             string mp3 = Path.Combine(Videos.Scratch, "medium.mp3");
@@ -102,6 +118,26 @@ namespace ProLoad.Tests
                 ui.Pump(100);
                 Assert.True(form.IsDisposed);
                 Assert.False(MySettingsProperty.Settings.dscpresence);
+            }
+        }
+
+        [Fact]
+        public void J6_DraggingTheHeaderMovesTheWindowWithThePointer()
+        {
+            using (Ui ui = new Ui())
+            using (Form1 form = Open(ui))
+            {
+                MethodInfo press = typeof(Control).GetMethod("OnMouseDown", BindingFlags.NonPublic | BindingFlags.Instance);
+                MethodInfo move = typeof(Control).GetMethod("OnMouseMove", BindingFlags.NonPublic | BindingFlags.Instance);
+                press.Invoke(form.Panel1, new object[] { new MouseEventArgs(MouseButtons.Left, 1, 30, 10, 0) });
+                Cursor.Position = new Point(400, 300);
+                move.Invoke(form.Panel1, new object[] { new MouseEventArgs(MouseButtons.Left, 0, 35, 15, 0) });
+                Assert.Equal(new Point(370, 290), form.Location);
+
+                Cursor.Position = new Point(200, 250);
+                move.Invoke(form.Panel1, new object[] { new MouseEventArgs(MouseButtons.None, 0, 35, 15, 0) });
+                Assert.Equal(new Point(370, 290), form.Location);
+                form.Close();
             }
         }
 

@@ -13,7 +13,8 @@ using Xunit;
 namespace ProLoad.Tests
 {
     // Pumps the window messages of the test's thread and answers the dialogs that the windows open,
-    // on this thread or on their own: a message box is noted and closed, a file dialog gets FileToOpen.
+    // on this thread or on their own: a message box is noted and closed, a file dialog gets FileToOpen,
+    // an input box gets TextToEnter.
     internal sealed class Ui : IDisposable
     {
         private const BindingFlags Hidden = BindingFlags.NonPublic | BindingFlags.Instance;
@@ -24,6 +25,8 @@ namespace ProLoad.Tests
 
         public string FileToOpen;
 
+        public string TextToEnter;
+
         public Ui()
         {
             timer.Tick += Answer;
@@ -32,7 +35,9 @@ namespace ProLoad.Tests
 
         private void Answer(object sender, EventArgs e)
         {
-            foreach (Form form in Application.OpenForms.Cast<Form>().ToArray())
+            Form[] open = Application.OpenForms.Cast<Form>().ToArray();
+            answered.IntersectWith(open);
+            foreach (Form form in open)
             {
                 if (!answered.Add(form))
                 {
@@ -49,6 +54,11 @@ namespace ProLoad.Tests
                     object dialog = type.GetField("owner", Hidden).GetValue(form);
                     ((ComboBox)typeof(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog)).Text = FileToOpen;
                     ((Button)typeof(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog)).PerformClick();
+                }
+                else if (type == typeof(Form) && form.AcceptButton != null)
+                {
+                    form.Controls.OfType<TextBox>().Single().Text = TextToEnter;
+                    form.AcceptButton.PerformClick();
                 }
             }
         }
