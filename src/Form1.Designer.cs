@@ -298,34 +298,41 @@ namespace ProLoad
             else
             {
                 Labelstat.Text = "Status: Start download...";
-                ThreadStart start = new ThreadStart(downloadFile);
+                string URL = TextBox1.Text, PathTo = TextBox2.Text;
+                ThreadStart start = () => downloadFile(URL, PathTo);
                 Thread thread = new Thread(start);
                 MySettingsProperty.Settings.download = true;
                 thread.Start();
             }
-            MySettingsProperty.Settings.url = SaveFileDialog1.FileName;
+            MySettingsProperty.Settings.url = TextBox2.Text;
             MySettingsProperty.Settings.Save();
         }
 
         [MethodImpl(MethodImplOptions.NoOptimization | MethodImplOptions.NoInlining)]
-        private void downloadFile()
+        private void downloadFile(string URL, string PathTo)
         {
             string str = Conversions.ToString(new Random().Next(999, 9999));
             MySettingsProperty.Settings.download = true;
             MySettings settings = MySettingsProperty.Settings;
             MySettings settings2 = MySettingsProperty.Settings;
             settings.downlaodsize = checked(settings2.downlaodsize + 1);
-            YouTubeVideo video = YouTube.Default.GetVideo(TextBox1.Text);
+            YouTubeVideo video = YouTube.Default.GetVideo(URL);
             this.dStatus = "Downloading...";
             this.SetLabelText(Labelstat, "Status: Downloading... ");
-            this.SaveVideo(TextBox1.Text, MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "\\File-" + str + ".mp4");
+            this.SaveVideo(URL, MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "\\File-" + str + ".mp4");
             MySettings settings3 = MySettingsProperty.Settings;
             MySettings settings4 = MySettingsProperty.Settings;
             settings3.downlaodsize = checked(settings4.downlaodsize - 1);
-            Process process = new Process();
+            using Process process = new Process();
             string str2 = Conversions.ToString(MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "\\File-" + str + ".mp4");
             string str3 = str2;
             str3 = str3.Replace(".mp4", ".mp3");
+            if (!File.Exists(str2))
+            {
+                this.SetLabelText(Labelstat, "Status: Download failed!");
+                MySettingsProperty.Settings.download = false;
+                return;
+            }
             try
             {
                 this.dStatus = "Convert...";
@@ -334,7 +341,7 @@ namespace ProLoad
                 settings5.convertsize = checked(settings6.convertsize + 1);
                 this.SetLabelText(Labelstat, "Status: Convert ...");
                 process.StartInfo.FileName = Path.GetFileName(Application.ExecutablePath + @"\ffmpeg.exe");
-                if (TextBox2.Text.EndsWith(".mp3"))
+                if (PathTo.EndsWith(".mp3"))
                 {
                     if (rbHigh.Checked)
                     {
@@ -352,7 +359,8 @@ namespace ProLoad
                 else
                 {
                     Interaction.MsgBox("This function is currently disabled!", MsgBoxStyle.Critical, null);
-                    process.StartInfo.Arguments = string.Format("-i \"{0}\" -vn -acodec copy \"{1}\" ", str2, str2 + ".m4a");
+                    str3 = str2 + ".m4a";
+                    process.StartInfo.Arguments = string.Format("-i \"{0}\" -vn -acodec copy \"{1}\" ", str2, str3);
                 }
                 process.Start();
                 this.SetLabelText(Labelstat, "Status: Convert to path...");
@@ -360,14 +368,14 @@ namespace ProLoad
                 {
                     try
                     {
-                        if (MyProject.Computer.FileSystem.FileExists(str3))
+                        if (MyProject.Computer.FileSystem.FileExists(str3) || process.HasExited)
                         {
-                            FileSystem.Rename(str3, TextBox2.Text);
+                            MyProject.Computer.FileSystem.MoveFile(str3, PathTo, true);
                             File.Delete(str2);
                             break;
                         }
                     }
-                    catch (Exception exception2)
+                    catch (Exception exception2) when (!process.HasExited)
                     {
                         ProjectData.SetProjectError(exception2);
                         Exception exception3 = exception2;
@@ -389,6 +397,8 @@ namespace ProLoad
                 ProjectData.SetProjectError(exception4);
                 Exception ex = exception4;
                 this.SetLabelText(Labelstat, "Status: ERROR with ffmpeg.exe!");
+                MySettingsProperty.Settings.download = false;
+                MySettingsProperty.Settings.convertsize = checked(MySettingsProperty.Settings.convertsize - 1);
                 Interaction.MsgBox(ex.Message, MsgBoxStyle.Critical, null);
                 ProjectData.ClearProjectError();
             }

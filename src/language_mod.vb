@@ -1,7 +1,7 @@
 Namespace ProLoad
 Module language_mod
     Sub DE()
-        Dim form As Form1 = New Form1
+        Dim form As Form1 = My.Forms.Form1
 
         ' Button1 is the task button and Button2 the language button.
         form.Button1.Text = "Aufgabe"

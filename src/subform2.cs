@@ -164,16 +164,17 @@ namespace ProLoad
                 try
                 {
                     setLabelText("Status: Search for libvideo.dll ...");
-                    WebClient wc = new();
-                    string path = Environment.CurrentDirectory;
+                    using WebClient wc = new();
+                    string path = Path.GetDirectoryName(Application.ExecutablePath);
                     Thread.Sleep(1000);
                     setLabelText("Status: Delete old libvideo.dll ...");
                     Thread.Sleep(1000);
-                    File.Delete(path + @"\libvideo.dll");
                     Console.WriteLine(path);
                     Thread.Sleep(1000);
                     setLabelText("Status: Download new libvideo.dll ...");
-                    wc.DownloadFile("https://github.com/exampledev/ProLoader/raw/master/ProLoader/libvideo.dll", path + @"\libvideo.dll");
+                    wc.DownloadFile("https://github.com/exampledev/ProLoader/raw/master/ProLoader/libvideo.dll", path + @"\libvideo.dll.new");
+                    File.Delete(path + @"\libvideo.dll");
+                    File.Move(path + @"\libvideo.dll.new", path + @"\libvideo.dll");
                     Thread.Sleep(2000);
                     setLabelText("Status: Download new DiscordRPC.dll failed");
                     Thread.Sleep(2000);
@@ -196,7 +197,7 @@ namespace ProLoad
 
                     if (MessageBox.Show("Update aviable! Do you want to Download?", "Updater", MessageBoxButtons.YesNo) == DialogResult.Yes)
                     {
-                        WebClient client = new WebClient();
+                        using WebClient client = new WebClient();
                         string theVersion = client.DownloadString("https://raw.githubusercontent.com/exampledev/ProLoader/master/version.txt");
                         client.DownloadFile("https://github.com/exampledev/ProLoader/archive/" + theVersion + ".zip", Path.GetDirectoryName(Application.ExecutablePath) + @"\" + theVersion + ".zip");
                         Interaction.MsgBox("File was saved as " + Path.GetDirectoryName(Application.ExecutablePath) + @"\" + theVersion + ".zip");

@@ -418,14 +418,15 @@ namespace ProLoad
                 Labelstat.Text = "Status: Start download...";
 
                 // 1. Start the worker thread:
-                var newThread = new Thread(downloadFile);
+                string URL = TextBox1.Text, PathTo = TextBox2.Text;
+                var newThread = new Thread(() => downloadFile(URL, PathTo));
                 MySettingsProperty.Settings.download = true;
                 newThread.Start();
                 // worker thread will exit, when the download is finished!
             }
 
             // Then save the File Path
-            MySettingsProperty.Settings.url = SaveFileDialog1.FileName;
+            MySettingsProperty.Settings.url = TextBox2.Text;
             MySettingsProperty.Settings.Save();
         }
 
@@ -501,7 +502,7 @@ namespace ProLoad
 
 
         [MethodImpl(MethodImplOptions.NoInlining | MethodImplOptions.NoOptimization)]
-        private void downloadFile()
+        private void downloadFile(string URL, string PathTo)
         {
             string rand = Conversions.ToString(new Random().Next(999, 9999));
             MySettingsProperty.Settings.download = true;
@@ -509,19 +510,25 @@ namespace ProLoad
             MySettings settings = MySettingsProperty.Settings;
             settings.downlaodsize = checked(settings.downlaodsize + 1);
 
-            var yttd = VideoLibrary.YouTube.Default.GetVideo(TextBox1.Text);
+            var yttd = VideoLibrary.YouTube.Default.GetVideo(URL);
             SetLabelText(Labelstat, "Status: Downloading... ");
-            SaveVideo(TextBox1.Text, MyProject.Computer.FileSystem.SpecialDirectories.Desktop + @"\File-" + rand + ".mp4");
+            SaveVideo(URL, MyProject.Computer.FileSystem.SpecialDirectories.Desktop + @"\File-" + rand + ".mp4");
             // [4.2.2] downlaod progress is done - Status -1 for downloadsize
             settings = MySettingsProperty.Settings;
             settings.downlaodsize = checked(settings.downlaodsize - 1);
-            Process proc = new Process();
+            using Process proc = new Process();
             // Download Progess is finish!
             string relFile, endFile; // For Youtube Download
             relFile = MyProject.Computer.FileSystem.SpecialDirectories.Desktop + @"\File-" + rand + ".mp4";
             endFile = relFile;
             // Change the file extension to mp3
             endFile = endFile.Replace(".mp4", ".mp3"); // Change this for a different Soundformat
+            if (!File.Exists(relFile))
+            {
+                SetLabelText(Labelstat, "Status: Download failed!");
+                MySettingsProperty.Settings.download = false;
+                return;
+            }
             try
             {
                 // [4.2.1] Add 1 Counter for ffmpeg
@@ -531,14 +538,15 @@ namespace ProLoad
                 // .exe for ffmpeg
                 proc.StartInfo.FileName = Path.GetFileName(Application.ExecutablePath + @"\ffmpeg.exe");
                 // Check if path selected ends on mp3
-                if (TextBox2.Text.EndsWith(".mp3"))
+                if (PathTo.EndsWith(".mp3"))
                 {
                     proc.StartInfo.Arguments = string.Format("-i \"{0}\" -f mp3 -ab 324k -acodec libmp3lame \"{1}\" ", relFile, endFile);
                 }
                 else
                 {
                     Interaction.MsgBox("This function is currently disabled!", MsgBoxStyle.Critical);
-                    proc.StartInfo.Arguments = string.Format("-i \"{0}\" -vn -acodec copy \"{1}\" ", relFile, relFile + ".m4a");
+                    endFile = relFile + ".m4a";
+                    proc.StartInfo.Arguments = string.Format("-i \"{0}\" -vn -acodec copy \"{1}\" ", relFile, endFile);
                 }
                 // Start convert
                 proc.StartInfo.WindowStyle = ProcessWindowStyle.Hidden;
@@ -549,15 +557,15 @@ namespace ProLoad
                     try
                     {
                         // Convert progess is finish!
-                        if (MyProject.Computer.FileSystem.FileExists(endFile))
+                        if (MyProject.Computer.FileSystem.FileExists(endFile) || proc.HasExited)
                         {
-                            FileSystem.Rename(endFile, TextBox2.Text);
+                            MyProject.Computer.FileSystem.MoveFile(endFile, PathTo, true);
                             // Delete the prev .mp4 -> Youtube Video
                             File.Delete(relFile);
                             break;
                         }
                     }
-                    catch (Exception)
+                    catch (Exception) when (!proc.HasExited)
                     {
                         // This is for Timeout Issues
                     }
@@ -575,6 +583,9 @@ namespace ProLoad
             catch (Exception coex)
             {
                 SetLabelText(Labelstat, "Status: ERROR with ffmpeg.exe!");
+                MySettingsProperty.Settings.download = false;
+                settings = MySettingsProperty.Settings;
+                settings.convertsize = checked(settings.convertsize - 1);
                 Interaction.MsgBox(coex.Message, MsgBoxStyle.Critical);
             }
         }
@@ -589,7 +600,7 @@ namespace ProLoad
             string num = Path.GetFileName(Application.ExecutablePath + @"\List-" + rand);
             if (OpenFileDialog1.ShowDialog() == DialogResult.OK)
             {
-                var sr = new StreamReader(OpenFileDialog1.FileName);
+                using var sr = new StreamReader(OpenFileDialog1.FileName);
                 try
                 {
                     string linec = sr.ReadLine();
@@ -648,13 +659,19 @@ namespace ProLoad
             // [4.2.2] downlaod progress is done - Status -1 for downloadsize
             settings = MySettingsProperty.Settings;
             settings.downlaodsize = checked(settings.downlaodsize - 1);
-            Process proc = new Process();
+            using Process proc = new Process();
             // Download Progess is finish!
             string relFile, endFile; // For Youtube Download
             relFile = MyProject.Computer.FileSystem.SpecialDirectories.Desktop + @"\File-" + rand + ".mp4";
             endFile = relFile;
             // Change the file extension to mp3
             endFile = endFile.Replace(".mp4", ".mp3"); // Change this for a different Soundformat
+            if (!File.Exists(relFile))
+            {
+                SetLabelText(Labelstat, "Status: Download failed!");
+                MySettingsProperty.Settings.download = false;
+                return;
+            }
             try
             {
                 // [4.2.1] Add 1 Counter for ffmpeg
@@ -682,15 +699,15 @@ namespace ProLoad
                     try
                     {
                         // Convert progess is finish!
-                        if (MyProject.Computer.FileSystem.FileExists(endFile))
+                        if (MyProject.Computer.FileSystem.FileExists(endFile) || proc.HasExited)
                         {
-                            FileSystem.Rename(endFile, PathTo);
+                            MyProject.Computer.FileSystem.MoveFile(endFile, PathTo, true);
                             // Delete the prev .mp4 -> Youtube Video
                             File.Delete(relFile);
                             break;
                         }
                     }
-                    catch (Exception)
+                    catch (Exception) when (!proc.HasExited)
                     {
                         // This is for Timeout Issues
                     }
@@ -708,6 +725,9 @@ namespace ProLoad
             catch (Exception coex)
             {
                 SetLabelText(Labelstat, "Status: ERROR with ffmpeg.exe!");
+                MySettingsProperty.Settings.download = false;
+                settings = MySettingsProperty.Settings;
+                settings.convertsize = checked(settings.convertsize - 1);
                 Interaction.MsgBox(coex.Message, MsgBoxStyle.Critical);
             }
         }

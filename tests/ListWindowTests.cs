@@ -43,15 +43,21 @@ namespace ProLoad.Tests
         public void J15_DownloadConvertsAtHighQualityToThePath()
         {
             string mp3 = Path.Combine(Videos.Scratch, "high.mp3");
+            string m4a = Path.Combine(Videos.Scratch, "high.m4a");
+            File.WriteAllText(mp3, "an older file");
             using (Ui ui = new Ui())
             using (subform3 form = Open(ui))
             {
-                form.TextBox1.Text = Videos.Short;
-                form.TextBox2.Text = mp3;
-                form.Button1.PerformClick();
-                Assert.True(ui.Until(() => form.Labelstat.Text == "Status: Download complete!"), form.Labelstat.Text);
+                Assert.Equal("Status: Download complete!", ui.Download(form.TextBox1, form.TextBox2, form.Button1, form.Labelstat, Videos.Short, mp3));
                 Assert.True(ui.Until(() => Videos.BitRate(mp3) == "320000"));
+                Assert.Equal(mp3, MySettingsProperty.Settings.url);
                 Assert.Empty(ui.Messages);
+
+                Assert.Equal("Status: ERROR with ffmpeg.exe!", ui.Download(form.TextBox1, form.TextBox2, form.Button1, form.Labelstat, Videos.Broken, mp3));
+                Assert.True(ui.Until(() => ui.Messages.Count == 1));
+                Assert.Equal("Status: Download failed!", ui.Download(form.TextBox1, form.TextBox2, form.Button1, form.Labelstat, Videos.Gone, mp3));
+                Assert.Equal("Status: Download complete!", ui.Download(form.TextBox1, form.TextBox2, form.Button1, form.Labelstat, Videos.Short, m4a));
+                Assert.True(File.Exists(m4a));
             }
         }
 
@@ -68,18 +74,19 @@ namespace ProLoad.Tests
         }
 
         [Fact]
-        public void J17_ListDownloadsEveryLinkFromTheFirstAndReportsTheOneThatFails()
+        public void J17_ListDownloadsEveryLinkFromTheFirstAndReportsTheOnesThatFail()
         {
             string list = Path.Combine(Videos.Scratch, "YouTubeList.txt");
-            File.WriteAllLines(list, new[] { Videos.Short, Videos.Unknown, Videos.Second });
+            string[] links = { Videos.Short, Videos.Unknown, Videos.Gone, Videos.Broken, Videos.Second };
+            File.WriteAllLines(list, links);
             using (Ui ui = new Ui { FileToOpen = list })
             using (subform3 form = Open(ui))
             {
                 form.Button3.PerformClick();
-                Assert.Equal(new[] { Videos.Short, Videos.Unknown, Videos.Second }, form.ListBox1.Items.Cast<string>());
-                Assert.Equal(2, ui.Messages.Count);
+                Assert.Equal(links, form.ListBox1.Items.Cast<string>());
+                Assert.Equal(4, ui.Messages.Count);
                 Assert.StartsWith("Error with \"" + Videos.Unknown + "\"", ui.Messages[0]);
-                string folder = ui.Messages[1].Split('"')[1];
+                string folder = ui.Messages[3].Split('"')[1];
                 Assert.StartsWith("List-", folder);
                 Assert.True(ui.Until(() => Directory.GetFiles(folder).Length == 2 && Videos.BitRate(Path.Combine(folder, "Second Song.mp3")) == "224000"));
                 Assert.True(File.Exists(Path.Combine(folder, "Test Song.mp3")));

@@ -88,15 +88,30 @@ namespace ProLoad.Tests
                 form.Button7.PerformClick();
                 Assert.Equal("Status: Please enter a Path!", form.Labelstat.Text);
 
-                form.TextBox2.Text = mp3;
-                form.SaveFileDialog1.FileName = mp3;
+                File.WriteAllText(mp3, "an older file");
                 form.rbLow.Checked = true;
-                form.Button7.PerformClick();
-                Assert.True(ui.Until(() => form.Labelstat.Text == "Status: Download complete!"), form.Labelstat.Text);
+                Assert.Equal("Status: Download complete!", ui.Download(form.TextBox1, form.TextBox2, form.Button7, form.Labelstat, Videos.Short, mp3));
                 Assert.True(ui.Until(() => Videos.BitRate(mp3) == "128000"));
                 Assert.Equal(left, Directory.GetFiles(desktop, "File-*.mp4").Length);
                 Assert.Equal(mp3, MySettingsProperty.Settings.url);
                 Assert.Empty(ui.Messages);
+                form.Close();
+            }
+        }
+
+        [Fact]
+        public void J4_BrokenOrVanishedVideoEndsTheDownloadAndOtherFileTypesAreCopied()
+        {
+            string m4a = Path.Combine(Videos.Scratch, "copied.m4a");
+            using (Ui ui = new Ui())
+            using (Form1 form = Open(ui))
+            {
+                Assert.Equal("Status: ERROR with ffmpeg.exe!", ui.Download(form.TextBox1, form.TextBox2, form.Button7, form.Labelstat, Videos.Broken, Path.Combine(Videos.Scratch, "broken.mp3")));
+                Assert.True(ui.Until(() => ui.Messages.Count == 1));
+                Assert.Equal("Status: Download failed!", ui.Download(form.TextBox1, form.TextBox2, form.Button7, form.Labelstat, Videos.Gone, Path.Combine(Videos.Scratch, "gone.mp3")));
+                Assert.Equal("Status: Download complete!", ui.Download(form.TextBox1, form.TextBox2, form.Button7, form.Labelstat, Videos.Short, m4a));
+                Assert.Contains("This function is currently disabled!", ui.Messages);
+                Assert.True(File.Exists(m4a));
                 form.Close();
             }
         }

@@ -77,6 +77,19 @@ namespace ProLoad.Tests
             return true;
         }
 
+        // Starts a download with the window's own button and waits for the status that ends it.
+        public string Download(TextBox link, TextBox path, Button start, Label status, string url, string file)
+        {
+            string[] ends = { "Status: Download complete!", "Status: Download failed!", "Status: ERROR with ffmpeg.exe!" };
+            link.Text = url;
+            path.Text = file;
+            // Mono disables the window while a message box is open.
+            Until(() => start.CanSelect);
+            start.PerformClick();
+            Until(() => ends.Contains(status.Text));
+            return status.Text;
+        }
+
         public void Pump(int milliseconds)
         {
             DateTime end = DateTime.Now.AddMilliseconds(milliseconds);
@@ -101,6 +114,10 @@ namespace ProLoad.Tests
         public static readonly string Long = "https://youtu.be/long1";
         public static readonly string Second = "https://www.youtube.com/watch?v=def456&t=3";
         public static readonly string Unknown = "https://www.youtube.com/watch?v=nothere";
+        // Found, but ffmpeg can't read it.
+        public static readonly string Broken = "https://youtu.be/bad1";
+        // Found, but gone when its bytes are read.
+        public static readonly string Gone = "https://youtu.be/gone1";
         public static readonly string LongTitle = "A title of a sample video that is longer than forty characters";
 
         public static readonly string Scratch = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "proload-tests-" + Process.GetCurrentProcess().Id)).FullName;
@@ -111,6 +128,8 @@ namespace ProLoad.Tests
             Make(Path.Combine(folder, "Test Song [abc123].mp4"));
             Make(Path.Combine(folder, LongTitle + " [long1].mp4"));
             Make(Path.Combine(folder, "Second Song [def456].mp4"));
+            File.WriteAllText(Path.Combine(folder, "Broken Song [bad1].mp4"), "not a video");
+            Run("ln", "-s \"" + Path.Combine(folder, "nothing") + "\" \"" + Path.Combine(folder, "Gone Song [gone1].mp4") + "\"");
             Environment.SetEnvironmentVariable("VIDEOLIBRARY_FOLDER", folder);
         }
 

@@ -1,4 +1,3 @@
-using System;
 using System.IO;
 using System.Windows.Forms;
 using ProLoad.My;
@@ -47,28 +46,17 @@ namespace ProLoad.Tests
         }
 
         [Fact]
-        public void J11_DownloadWithoutTheWebShowsItsErrorThenKeepsTheCheckResult()
+        public void J11_DownloadWithoutTheWebShowsItsErrorKeepsTheLibraryAndTheCheckResult()
         {
-            string folder = Directory.CreateDirectory(Path.Combine(Videos.Scratch, "current")).FullName;
-            File.WriteAllText(Path.Combine(folder, "libvideo.dll"), "old");
-            string current = Environment.CurrentDirectory;
-            Environment.CurrentDirectory = folder;
-            try
+            using (Ui ui = new Ui())
+            using (subform2 form = Open(ui))
             {
-                using (Ui ui = new Ui())
-                using (subform2 form = Open(ui))
-                {
-                    form.Button5.PerformClick();
-                    Assert.True(ui.Until(() => form.Label2.Text == "Status: You already have the latest version", 30), form.Label2.Text);
-                    ui.Pump(500);
-                    Assert.Equal("Status: You already have the latest version", form.Label2.Text);
-                    Assert.Single(ui.Messages);
-                    Assert.False(File.Exists(Path.Combine(folder, "libvideo.dll")));
-                }
-            }
-            finally
-            {
-                Environment.CurrentDirectory = current;
+                form.Button5.PerformClick();
+                Assert.True(ui.Until(() => form.Label2.Text == "Status: You already have the latest version", 30), form.Label2.Text);
+                ui.Pump(500);
+                Assert.Equal("Status: You already have the latest version", form.Label2.Text);
+                Assert.Single(ui.Messages);
+                Assert.True(File.Exists(Path.Combine(Path.GetDirectoryName(Application.ExecutablePath), "libvideo.dll")));
             }
         }
     }
