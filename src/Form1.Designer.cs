@@ -75,9 +75,8 @@ namespace ProLoad
             InitializeComponent();
         }
 
-        public object dscRich()
+        public void dscRich()
         {
-            object result = null;
             DiscordRPC.DiscordRpcClient discordRpcClient = new DiscordRPC.DiscordRpcClient("YOUR_DISCORD_APP_ID");
             DiscordRPC.RichPresence richPresence = new DiscordRPC.RichPresence();
             richPresence.Details = "Just startet...";
@@ -98,23 +97,22 @@ namespace ProLoad
                     richPresence.Details = this.dStatus;
                     richPresence.State = MySettingsProperty.Settings.video;
                     discordRpcClient.SetPresence(richPresence);
-                    Thread.Sleep(0xbb8);
+                    Thread.Sleep(3000);
                 }
                 else
                 {
                     richPresence.Details = "Looking for music";
                     richPresence.State = "(〜￣▽￣)〜";
                     discordRpcClient.SetPresence(richPresence);
-                    Thread.Sleep(0xbb8);
+                    Thread.Sleep(3000);
                 }
             }
             discordRpcClient.Dispose();
-            return result;
         }
 
         private void Me_MouseDown(object sender, MouseEventArgs e)
         {
-            mouseOffset = checked(new Point(0 - e.X, 0 - e.Y));
+            mouseOffset = new Point(0 - e.X, 0 - e.Y);
         }
 
         private void Me_MouseMove(object sender, MouseEventArgs e)
@@ -137,10 +135,10 @@ namespace ProLoad
             MySettingsProperty.Settings.convertsize = 0;
             MySettingsProperty.Settings.downlaodsize = 0;
             MySettingsProperty.Settings.finsize = 0;
-            string str = Conversions.ToString(MyProject.Application.Info.Version.Major) + "." + Conversions.ToString(MyProject.Application.Info.Version.Minor);
+            string currentVersion = Conversions.ToString(MyProject.Application.Info.Version.Major) + "." + Conversions.ToString(MyProject.Application.Info.Version.Minor);
             TextBox2.Text = MySettingsProperty.Settings.url;
-            Labelversion.Text = Conversions.ToString(MyProject.Application.Info.Version.Major) + "." + Conversions.ToString(MyProject.Application.Info.Version.Minor);
-            if (Operators.ConditionalCompareObjectEqual(Class1.UpdateURL("https://downloads.example/proloader/version.txt", str, My.Resources.Resources.changelog), true, false) && (MessageBox.Show("Update aviable! Do you want to open GitHub?", "Updater", MessageBoxButtons.YesNo) == DialogResult.Yes))
+            Labelversion.Text = currentVersion;
+            if (Operators.ConditionalCompareObjectEqual(Class1.UpdateURL("https://downloads.example/proloader/version.txt", currentVersion, My.Resources.Resources.changelog), true, false) && (MessageBox.Show("Update aviable! Do you want to open GitHub?", "Updater", MessageBoxButtons.YesNo) == DialogResult.Yes))
             {
                 Process.Start("https://downloads.example/proloader/releases");
                 Interaction.MsgBox(Class1.changelogString, MsgBoxStyle.Information, "What's new in the next update?");
@@ -161,7 +159,6 @@ namespace ProLoad
                 catch (Exception ex)
                 {
                     ProjectData.SetProjectError(ex);
-                    Exception ex2 = ex;
                     Labelstat.Text = "Status: Missing FFmpeg.exe - Start again";
                     ProjectData.ClearProjectError();
                 }
@@ -202,14 +199,13 @@ namespace ProLoad
             try
             {
                 YouTubeVideo video = YouTube.Default.GetVideo(Link);
-                File.WriteAllBytes(Path, ((Video)video).GetBytes());
+                File.WriteAllBytes(Path, video.GetBytes());
                 MySettingsProperty.Settings.video = video.Title;
             }
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
-                Interaction.MsgBox(ex2.Message, MsgBoxStyle.Critical, null);
+                Interaction.MsgBox(ex.Message, MsgBoxStyle.Critical, null);
                 ProjectData.ClearProjectError();
             }
         }
@@ -226,7 +222,6 @@ namespace ProLoad
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 Labelvid.Text = "Video: Not found";
                 Button7.Enabled = false;
                 ProjectData.ClearProjectError();
@@ -311,23 +306,18 @@ namespace ProLoad
         [MethodImpl(MethodImplOptions.NoOptimization | MethodImplOptions.NoInlining)]
         private void downloadFile(string URL, string PathTo)
         {
-            string str = Conversions.ToString(new Random().Next(999, 9999));
+            string rand = Conversions.ToString(new Random().Next(999, 9999));
             MySettingsProperty.Settings.download = true;
-            MySettings settings = MySettingsProperty.Settings;
-            MySettings settings2 = MySettingsProperty.Settings;
-            settings.downlaodsize = checked(settings2.downlaodsize + 1);
-            YouTubeVideo video = YouTube.Default.GetVideo(URL);
+            MySettingsProperty.Settings.downlaodsize = checked(MySettingsProperty.Settings.downlaodsize + 1);
+            YouTube.Default.GetVideo(URL);
             this.dStatus = "Downloading...";
             this.SetLabelText(Labelstat, "Status: Downloading... ");
-            this.SaveVideo(URL, MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "\\File-" + str + ".mp4");
-            MySettings settings3 = MySettingsProperty.Settings;
-            MySettings settings4 = MySettingsProperty.Settings;
-            settings3.downlaodsize = checked(settings4.downlaodsize - 1);
+            this.SaveVideo(URL, MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "\\File-" + rand + ".mp4");
+            MySettingsProperty.Settings.downlaodsize = checked(MySettingsProperty.Settings.downlaodsize - 1);
             using Process process = new Process();
-            string str2 = Conversions.ToString(MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "\\File-" + str + ".mp4");
-            string str3 = str2;
-            str3 = str3.Replace(".mp4", ".mp3");
-            if (!File.Exists(str2))
+            string relFile = MyProject.Computer.FileSystem.SpecialDirectories.Desktop + "\\File-" + rand + ".mp4";
+            string endFile = relFile.Replace(".mp4", ".mp3");
+            if (!File.Exists(relFile))
             {
                 this.SetLabelText(Labelstat, "Status: Download failed!");
                 MySettingsProperty.Settings.download = false;
@@ -336,31 +326,29 @@ namespace ProLoad
             try
             {
                 this.dStatus = "Convert...";
-                MySettings settings5 = MySettingsProperty.Settings;
-                MySettings settings6 = MySettingsProperty.Settings;
-                settings5.convertsize = checked(settings6.convertsize + 1);
+                MySettingsProperty.Settings.convertsize = checked(MySettingsProperty.Settings.convertsize + 1);
                 this.SetLabelText(Labelstat, "Status: Convert ...");
                 process.StartInfo.FileName = Path.GetFileName(Application.ExecutablePath + @"\ffmpeg.exe");
                 if (PathTo.EndsWith(".mp3"))
                 {
                     if (rbHigh.Checked)
                     {
-                        process.StartInfo.Arguments = string.Format("-i \"{0}\" -f mp3 -ab 324k -acodec libmp3lame \"{1}\" ", str2, str3);
+                        process.StartInfo.Arguments = string.Format("-i \"{0}\" -f mp3 -ab 324k -acodec libmp3lame \"{1}\" ", relFile, endFile);
                     }
                     else if (rbLow.Checked)
                     {
-                        process.StartInfo.Arguments = string.Format("-i \"{0}\" -f mp3 -ab 128k -acodec libmp3lame \"{1}\" ", str2, str3);
+                        process.StartInfo.Arguments = string.Format("-i \"{0}\" -f mp3 -ab 128k -acodec libmp3lame \"{1}\" ", relFile, endFile);
                     }
                     else
                     {
-                        process.StartInfo.Arguments = string.Format("-i \"{0}\" -f mp3 -ab 64k -acodec libmp3lame \"{1}\" ", str2, str3);
+                        process.StartInfo.Arguments = string.Format("-i \"{0}\" -f mp3 -ab 64k -acodec libmp3lame \"{1}\" ", relFile, endFile);
                     }
                 }
                 else
                 {
                     Interaction.MsgBox("This function is currently disabled!", MsgBoxStyle.Critical, null);
-                    str3 = str2 + ".m4a";
-                    process.StartInfo.Arguments = string.Format("-i \"{0}\" -vn -acodec copy \"{1}\" ", str2, str3);
+                    endFile = relFile + ".m4a";
+                    process.StartInfo.Arguments = string.Format("-i \"{0}\" -vn -acodec copy \"{1}\" ", relFile, endFile);
                 }
                 process.Start();
                 this.SetLabelText(Labelstat, "Status: Convert to path...");
@@ -368,34 +356,28 @@ namespace ProLoad
                 {
                     try
                     {
-                        if (MyProject.Computer.FileSystem.FileExists(str3) || process.HasExited)
+                        if (MyProject.Computer.FileSystem.FileExists(endFile) || process.HasExited)
                         {
-                            MyProject.Computer.FileSystem.MoveFile(str3, PathTo, true);
-                            File.Delete(str2);
+                            MyProject.Computer.FileSystem.MoveFile(endFile, PathTo, true);
+                            File.Delete(relFile);
                             break;
                         }
                     }
-                    catch (Exception exception2) when (!process.HasExited)
+                    catch (Exception ex) when (!process.HasExited)
                     {
-                        ProjectData.SetProjectError(exception2);
-                        Exception exception3 = exception2;
+                        ProjectData.SetProjectError(ex);
                         ProjectData.ClearProjectError();
                     }
                 }
                 MySettingsProperty.Settings.video = "...";
                 this.SetLabelText(Labelstat, "Status: Download complete!");
                 MySettingsProperty.Settings.download = false;
-                MySettings settings7 = MySettingsProperty.Settings;
-                MySettings settings8 = MySettingsProperty.Settings;
-                settings7.convertsize = checked(settings8.convertsize - 1);
-                MySettings settings9 = MySettingsProperty.Settings;
-                MySettings settings10 = MySettingsProperty.Settings;
-                settings9.finsize = checked(settings10.finsize + 1);
+                MySettingsProperty.Settings.convertsize = checked(MySettingsProperty.Settings.convertsize - 1);
+                MySettingsProperty.Settings.finsize = checked(MySettingsProperty.Settings.finsize + 1);
             }
-            catch (Exception exception4)
+            catch (Exception ex)
             {
-                ProjectData.SetProjectError(exception4);
-                Exception ex = exception4;
+                ProjectData.SetProjectError(ex);
                 this.SetLabelText(Labelstat, "Status: ERROR with ffmpeg.exe!");
                 MySettingsProperty.Settings.download = false;
                 MySettingsProperty.Settings.convertsize = checked(MySettingsProperty.Settings.convertsize - 1);
@@ -406,38 +388,36 @@ namespace ProLoad
 
         private void TextBox1_TextChanged_1(object sender, EventArgs e)
         {
-            string url = null;
+            string shownTitle = null;
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12;
             YouTubeVideo video;
 
             try
             {
                 video = YouTube.Default.GetVideo(TextBox1.Text);
-                Labelvid.Text = "Video: " + video.Title.Substring(0, checked((int)Math.Round(unchecked((double)video.Title.Length / 2.0)))) + " ~ ";
-                int num4 = 0;
-                string str = video.Title.Substring(0, video.Title.Length);
-                int num6 = 0;
-                while (num6 < str.Length)
+                Labelvid.Text = "Video: " + video.Title.Substring(0, checked((int)Math.Round(video.Title.Length / 2.0))) + " ~ ";
+                int titleLength = 0;
+                string title = video.Title;
+                int index = 0;
+                while (index < title.Length)
                 {
-                    num4 = checked(num4 + 1);
-                    Console.WriteLine(Conversions.ToString(num4));
-                    num6 = checked(num6 + 1);
+                    titleLength = checked(titleLength + 1);
+                    Console.WriteLine(Conversions.ToString(titleLength));
+                    index = checked(index + 1);
                 }
-                url = video.Title;
-                if (num4 > 40)
+                shownTitle = video.Title;
+                if (titleLength > 40)
                 {
-                    url = video.Title.Substring(0, checked((int)Math.Round(num4 / 2.0)));
+                    shownTitle = video.Title.Substring(0, checked((int)Math.Round(titleLength / 2.0)));
                 }
                 MySettingsProperty.Settings.fileName = video.Title;
-                Labelvid.Text = "Video: " + url + " ...";
-                Strings.Split(Labelvid.Text, ":", -1, CompareMethod.Binary);
+                Labelvid.Text = "Video: " + shownTitle + " ...";
                 SaveFileDialog1.FileName = video.Title;
                 Button7.Enabled = true;
             }
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                Exception ex2 = ex;
                 Labelvid.Text = "Video: Not found";
                 Button7.Enabled = false;
                 ProjectData.ClearProjectError();
