@@ -56,7 +56,7 @@ namespace ProLoad
 
         private void Me_MouseMove(object sender, MouseEventArgs e)
         {
-            if (Conversions.ToBoolean(Operators.ConditionalCompareObjectEqual(e.Button, MouseButtons.Left, false)))
+            if (e.Button == MouseButtons.Left)
             {
                 var mousePos = Control.MousePosition;
                 mousePos.Offset(mouseOffset.X, mouseOffset.Y);
@@ -74,14 +74,14 @@ namespace ProLoad
         // Check App data on Form load
         public void checkFiles_onLoad()
         {
-            int allfilesavailable = 0;
+            int filesFound = 0;
             statusText = "Status: Checking all files...";
             Thread.Sleep(1000);
             try
             {
                 if (File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\UpdateLibary 2_0.dll"))
                 {
-                    allfilesavailable = checked((int)Math.Round(allfilesavailable + 1d));
+                    filesFound = checked(filesFound + 1);
                     statusText = "Status: UpdateLibary found.";
                     Thread.Sleep(800);
                 }
@@ -89,7 +89,7 @@ namespace ProLoad
                 if (File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\Newtonsoft.Json.dll"))
                 {
 
-                    allfilesavailable = checked((int)Math.Round(allfilesavailable + 1d));
+                    filesFound = checked(filesFound + 1);
                     statusText = "Status: Newtonsoft found.";
                     Thread.Sleep(800);
                 }
@@ -97,7 +97,7 @@ namespace ProLoad
                 if (File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\libvideo.dll"))
                 {
 
-                    allfilesavailable = checked((int)Math.Round(allfilesavailable + 1d));
+                    filesFound = checked(filesFound + 1);
                     statusText = "Status: libvideo found.";
                     Thread.Sleep(800);
                 }
@@ -105,7 +105,7 @@ namespace ProLoad
                 if (File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\ffmpeg.exe"))
                 {
 
-                    allfilesavailable = checked((int)Math.Round(allfilesavailable + 1d));
+                    filesFound = checked(filesFound + 1);
                     statusText = "Status: ffmpeg found.";
                     Thread.Sleep(800);
                 }
@@ -113,24 +113,23 @@ namespace ProLoad
                 if (File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\DiscordRPC.dll"))
                 {
 
-                    allfilesavailable = checked((int)Math.Round(allfilesavailable + 1d));
+                    filesFound = checked(filesFound + 1);
                     statusText = "Status: DiscordRPC found.";
                     Thread.Sleep(800);
                 }
 
-                statusText = "Status: " + Conversions.ToString(allfilesavailable) + " of 5 Files available. Perfect!";
-                fouroffour(allfilesavailable, 5);
+                statusText = "Status: " + Conversions.ToString(filesFound) + " of 5 Files available. Perfect!";
+                warnMissingFiles(filesFound, 5);
             }
             catch (Exception ex)
             {
                 ProjectData.SetProjectError(ex);
-                var error = ex;
                 statusText = "Status: There is a fucking ERROR - Start again as Admin";
                 ProjectData.ClearProjectError();
             }
         }
 
-        private void fouroffour(int numberfound, int numbertotal)
+        private void warnMissingFiles(int numberfound, int numbertotal)
         {
             if (numberfound < numbertotal)
             {
@@ -148,10 +147,9 @@ namespace ProLoad
         }
 
         // Check UpdateLibary version on Github
-        private object DownloadNewVersions()
+        private void DownloadNewVersions()
         {
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12;
-            object result = default;
 
             // Download Libvideo and FFmpeg if missing
             if (Operators.CompareString(Button5.Text, "Download FFmpeg", false) == 0)
@@ -183,14 +181,13 @@ namespace ProLoad
                 catch (Exception ex)
                 {
                     ProjectData.SetProjectError(ex);
-                    var error = ex;
-                    Interaction.MsgBox(error.Message, MsgBoxStyle.Critical);
+                    Interaction.MsgBox(ex.Message, MsgBoxStyle.Critical);
                     ProjectData.ClearProjectError();
                 }
 
-                string availableVer = Conversions.ToString(MyProject.Application.Info.Version.Major) + "." + Conversions.ToString(MyProject.Application.Info.Version.Minor);
+                string currentVersion = Conversions.ToString(MyProject.Application.Info.Version.Major) + "." + Conversions.ToString(MyProject.Application.Info.Version.Minor);
                 new Class1();
-                if (Operators.ConditionalCompareObjectEqual(Class1.UpdateURL("https://raw.githubusercontent.com/exampledev/ProLoader/master/version.txt", availableVer, My.Resources.Resources.changelog), true, false))
+                if (Operators.ConditionalCompareObjectEqual(Class1.UpdateURL("https://raw.githubusercontent.com/exampledev/ProLoader/master/version.txt", currentVersion, My.Resources.Resources.changelog), true, false))
                 {
                     setLabelText("Status: New Version aviable!");
                     Interaction.MsgBox((Class1.changeLog()).ToString(), MsgBoxStyle.Information, "Whats new in the next version");
@@ -208,8 +205,6 @@ namespace ProLoad
                     setLabelText("Status: You already have the latest version");
                 }
             }
-
-            return result;
         }
 
         private void Button5_Click(object sender, EventArgs e)
@@ -233,17 +228,16 @@ namespace ProLoad
             // Download ffmpeg
             if (!File.Exists(Path.GetDirectoryName(Application.ExecutablePath) + @"\ffmpeg.exe"))
             {
-                var ffmpegcl = new WebClient();
+                var webClient = new WebClient();
                 try
                 {
-                    string ffmpgurl = "https://onedrive.live.com/download.aspx?cid=YOUR_CID&authKey=YOUR_AUTH_KEY&resid=YOUR_RESOURCE_ID&ithint=%2Eexe";        // filelink
+                    string address = "https://onedrive.live.com/download.aspx?cid=YOUR_CID&authKey=YOUR_AUTH_KEY&resid=YOUR_RESOURCE_ID&ithint=%2Eexe";        // filelink
 
-                    ffmpegcl.DownloadFile(ffmpgurl, Path.GetDirectoryName(Application.ExecutablePath) + @"\ffmpeg.exe");
+                    webClient.DownloadFile(address, Path.GetDirectoryName(Application.ExecutablePath) + @"\ffmpeg.exe");
                 }
                 catch (Exception ex)
                 {
                     ProjectData.SetProjectError(ex);
-                    var error = ex;
                     My.MyProject.Forms.subform3.Labelstat.Text = "Status: Missing FFmpeg.exe - Please Install it";
                     Label2.Text = "Status: Missing FFmpeg.exe - Please Install it";
                     ProjectData.ClearProjectError();
@@ -251,11 +245,11 @@ namespace ProLoad
             }
         }
 
-        void downloade(object sender, DownloadProgressChangedEventArgs e)
+        void downloadProgressChanged(object sender, DownloadProgressChangedEventArgs e)
         {
-            string recieved = Conversions.ToString(e.BytesReceived / 1024d / 1024d) + " MB / " + Conversions.ToString(e.TotalBytesToReceive / 1024d / 1024d);
+            string received = Conversions.ToString(e.BytesReceived / 1024d / 1024d) + " MB / " + Conversions.ToString(e.TotalBytesToReceive / 1024d / 1024d);
             string percent = Conversions.ToString(e.ProgressPercentage) + "%";
-            Label2.Text = "Status: Downloading... " + recieved + " - " + percent;
+            Label2.Text = "Status: Downloading... " + received + " - " + percent;
         }
 
         private void Button3_Click(object sender, EventArgs e)
