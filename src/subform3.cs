@@ -444,12 +444,12 @@ namespace ProLoad
             }
         }
 
-        private void SaveVideo(string Link, string Pathx)
+        private void SaveVideo(string Link, string Path)
         {
             try
             {
                 var video = VideoLibrary.YouTube.Default.GetVideo(Link);
-                System.IO.File.WriteAllBytes(Pathx, video.GetBytes());
+                System.IO.File.WriteAllBytes(Path, video.GetBytes());
             }
             catch (Exception ex)
             {
@@ -472,23 +472,23 @@ namespace ProLoad
             ServicePointManager.SecurityProtocol = SecurityProtocolType.Tls12;
             try
             {
-                var Ytvid = VideoLibrary.YouTube.Default.GetVideo(TextBox1.Text);
-                Labelvid88.Text = "Video: " + Ytvid.Title.Substring(0, checked((int)Math.Round(Ytvid.Title.Length / 2.0d))) + " ~ ";
-                int str = 0;
-                foreach (char txt in Ytvid.Title.Substring(0, Strings.Len(Ytvid.Title)))
+                var video = VideoLibrary.YouTube.Default.GetVideo(TextBox1.Text);
+                Labelvid88.Text = "Video: " + video.Title.Substring(0, checked((int)Math.Round(video.Title.Length / 2.0d))) + " ~ ";
+                int titleLength = 0;
+                foreach (char character in video.Title)
                 {
-                    str += 1;
-                    Console.WriteLine(str);
+                    titleLength += 1;
+                    Console.WriteLine(titleLength);
                 }
 
-                string sorce = Ytvid.Title;
-                if (str > 30)
+                string shownTitle = video.Title;
+                if (titleLength > 30)
                 {
-                    sorce = Ytvid.Title.Substring(0, checked((int)Math.Round(str / 2.0d)));
+                    shownTitle = video.Title.Substring(0, checked((int)Math.Round(titleLength / 2.0d)));
                 }
-                MySettingsProperty.Settings.fileName = Ytvid.Title;
+                MySettingsProperty.Settings.fileName = video.Title;
 
-                Labelvid88.Text = "Video: " + sorce + " ...";
+                Labelvid88.Text = "Video: " + shownTitle + " ...";
                 string[] EndName = Strings.Split(Labelvid88.Text, ":", -1, CompareMethod.Binary);
                 SaveFileDialog1.FileName = EndName[1];
                 Button1.Enabled = true;
@@ -506,14 +506,14 @@ namespace ProLoad
         {
             string rand = Conversions.ToString(new Random().Next(999, 9999));
             MySettingsProperty.Settings.download = true;
-            // [4.2.1] Count +1 for downloadsize var
+            // Count +1 for downloadsize var
             MySettings settings = MySettingsProperty.Settings;
             settings.downlaodsize = checked(settings.downlaodsize + 1);
 
-            var yttd = VideoLibrary.YouTube.Default.GetVideo(URL);
+            VideoLibrary.YouTube.Default.GetVideo(URL);
             SetLabelText(Labelstat, "Status: Downloading... ");
             SaveVideo(URL, MyProject.Computer.FileSystem.SpecialDirectories.Desktop + @"\File-" + rand + ".mp4");
-            // [4.2.2] downlaod progress is done - Status -1 for downloadsize
+            // download progress is done - Status -1 for downloadsize
             settings = MySettingsProperty.Settings;
             settings.downlaodsize = checked(settings.downlaodsize - 1);
             using Process proc = new Process();
@@ -531,7 +531,7 @@ namespace ProLoad
             }
             try
             {
-                // [4.2.1] Add 1 Counter for ffmpeg
+                // Add 1 Counter for ffmpeg
                 settings = MySettingsProperty.Settings;
                 settings.convertsize = checked(settings.convertsize + 1);
                 SetLabelText(Labelstat, "Status: Convert ...");
@@ -570,13 +570,13 @@ namespace ProLoad
                         // This is for Timeout Issues
                     }
                 }
-                // [4.2.1] Label Stats ==>> END // ALL DONE
+                // All done
                 SetLabelText(Labelstat, "Status: Download complete!");
                 MySettingsProperty.Settings.download = false;
-                // [4.2.1] convert stats -1
+                // convert stats -1
                 settings = MySettingsProperty.Settings;
                 settings.convertsize = checked(settings.convertsize - 1);
-                // [4.2.1] completloaded +1
+                // finished downloads +1
                 settings = MySettingsProperty.Settings;
                 settings.finsize = checked(settings.finsize + 1);
             }
@@ -597,50 +597,44 @@ namespace ProLoad
             OpenFileDialog1.FileName = "YouTubeList.txt";
             string rand = Conversions.ToString(new Random().Next(999, 9999));
             MyProject.Computer.FileSystem.CreateDirectory(Path.GetFileName(Application.ExecutablePath + @"\List-" + rand));
-            string num = Path.GetFileName(Application.ExecutablePath + @"\List-" + rand);
+            string listFolder = Path.GetFileName(Application.ExecutablePath + @"\List-" + rand);
             if (OpenFileDialog1.ShowDialog() == DialogResult.OK)
             {
                 using var sr = new StreamReader(OpenFileDialog1.FileName);
                 try
                 {
-                    string linec = sr.ReadLine();
-                    while (linec != null)
+                    string line = sr.ReadLine();
+                    while (line != null)
                     {
-                        ListBox1.Items.Add(linec);
-                        linec = sr.ReadLine();
+                        ListBox1.Items.Add(line);
+                        line = sr.ReadLine();
                     }
                     sr.Close();
                 }
                 catch (Exception)
                 {
-                    // don' othing just read the file!
+                    // do nothing, just read the file!
                 }
 
-                try
+                foreach (object item in ListBox1.Items)
                 {
-                    foreach (object item in ListBox1.Items)
+                    try
                     {
-                        try
+                        var video = VideoLibrary.YouTube.Default.GetVideo(Conversions.ToString(item));
+                        string fileName = video.Title.Replace("|", " - ");
+                        foreach (char invalidChar in Path.GetInvalidFileNameChars())
                         {
-                            var video = VideoLibrary.YouTube.Default.GetVideo(Conversions.ToString(item));
-                            string Cname = video.Title.Replace("|", " - ");
-                            foreach (char invalidChar in Path.GetInvalidFileNameChars())
-                            {
-                                Cname = Cname.Replace(invalidChar, '_');
-                            }
-                            DownloadList(Conversions.ToString(item), num + "\\" + Cname + ".mp3");
+                            fileName = fileName.Replace(invalidChar, '_');
+                        }
+                        DownloadList(Conversions.ToString(item), listFolder + "\\" + fileName + ".mp3");
 
-                        }
-                        catch (Exception ex)
-                        {
-                            Interaction.MsgBox(string.Format("Error with \"{0}\" - Try later again! - {1}", RuntimeHelpers.GetObjectValue(item), ex.Message), MsgBoxStyle.Exclamation);
-                        }
+                    }
+                    catch (Exception ex)
+                    {
+                        Interaction.MsgBox(string.Format("Error with \"{0}\" - Try later again! - {1}", item, ex.Message), MsgBoxStyle.Exclamation);
                     }
                 }
-                finally
-                {
-                }
-                Interaction.MsgBox(string.Format("Download successful! You can find your list in \"{0}\"", num), MsgBoxStyle.Information);
+                Interaction.MsgBox(string.Format("Download successful! You can find your list in \"{0}\"", listFolder), MsgBoxStyle.Information);
             }
         }
 
@@ -649,14 +643,14 @@ namespace ProLoad
         {
             string rand = Conversions.ToString(new Random().Next(999, 9999));
             MySettingsProperty.Settings.download = true;
-            // [4.2.1] Count +1 for downloadsize var
+            // Count +1 for downloadsize var
             MySettings settings = MySettingsProperty.Settings;
             settings.downlaodsize = checked(settings.downlaodsize + 1);
 
-            var yttd = VideoLibrary.YouTube.Default.GetVideo(URL);
+            VideoLibrary.YouTube.Default.GetVideo(URL);
             SetLabelText(Labelstat, "Status: Downloading... ");
             SaveVideo(URL, MyProject.Computer.FileSystem.SpecialDirectories.Desktop + @"\File-" + rand + ".mp4");
-            // [4.2.2] downlaod progress is done - Status -1 for downloadsize
+            // download progress is done - Status -1 for downloadsize
             settings = MySettingsProperty.Settings;
             settings.downlaodsize = checked(settings.downlaodsize - 1);
             using Process proc = new Process();
@@ -674,7 +668,7 @@ namespace ProLoad
             }
             try
             {
-                // [4.2.1] Add 1 Counter for ffmpeg
+                // Add 1 Counter for ffmpeg
                 settings = MySettingsProperty.Settings;
                 settings.convertsize = checked(settings.convertsize + 1);
                 SetLabelText(Labelstat, "Status: Convert ...");
@@ -712,13 +706,13 @@ namespace ProLoad
                         // This is for Timeout Issues
                     }
                 }
-                // [4.2.1] Label Stats ==>> END // ALL DONE
+                // All done
                 SetLabelText(Labelstat, "Status: Download complete!");
                 MySettingsProperty.Settings.download = false;
-                // [4.2.1] convert stats -1
+                // convert stats -1
                 settings = MySettingsProperty.Settings;
                 settings.convertsize = checked(settings.convertsize - 1);
-                // [4.2.1] completloaded +1
+                // finished downloads +1
                 settings = MySettingsProperty.Settings;
                 settings.finsize = checked(settings.finsize + 1);
             }
@@ -735,7 +729,7 @@ namespace ProLoad
 
         private void Button4_Click(object sender, EventArgs e)
         {
-            string txt = Interaction.InputBox("Enter a Link to your file!", "Download File");
+            string link = Interaction.InputBox("Enter a Link to your file!", "Download File");
             SaveFileDialog2.Title = "Search a Savepath";
             SaveFileDialog2.Filter = "Audio|*.mp3|Textdocument|*.txt|ZIP-File|*.zip|RAR-File|*.rar|EXE-File|*.exe|Video|*.mp4";
             try
@@ -743,7 +737,7 @@ namespace ProLoad
                 if (SaveFileDialog2.ShowDialog() == DialogResult.OK)
                 {
                     Labelstat.Text = "Status: Download a file...";
-                    MyProject.Computer.Network.DownloadFile(txt, SaveFileDialog2.FileName);
+                    MyProject.Computer.Network.DownloadFile(link, SaveFileDialog2.FileName);
                     Labelstat.Text = "Status: Download success!";
                 }
             }
