@@ -69,7 +69,7 @@ namespace ProLoad
             // 
             // Button2
             // 
-            this.Button2.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right);
+            this.Button2.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
             this.Button2.BackColor = global::System.Drawing.Color.Transparent;
             this.Button2.BackgroundImageLayout = global::System.Windows.Forms.ImageLayout.Zoom;
             this.Button2.FlatAppearance.BorderSize = 0;
@@ -199,7 +199,7 @@ namespace ProLoad
             // 
             // Button5
             // 
-            this.Button5.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right);
+            this.Button5.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
             this.Button5.BackColor = global::System.Drawing.Color.Transparent;
             this.Button5.BackgroundImageLayout = global::System.Windows.Forms.ImageLayout.Zoom;
             this.Button5.FlatAppearance.BorderSize = 0;
@@ -221,7 +221,7 @@ namespace ProLoad
             // 
             // Label1
             // 
-            this.Label1.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right);
+            this.Label1.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
             this.Label1.AutoSize = true;
             this.Label1.Font = new global::System.Drawing.Font("Microsoft Sans Serif", 12.0f, global::System.Drawing.FontStyle.Regular, global::System.Drawing.GraphicsUnit.Point, (byte)0);
             this.Label1.Location = new global::System.Drawing.Point(142, 54);

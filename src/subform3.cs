@@ -69,7 +69,7 @@ namespace ProLoad
             // 
             // TextBox2
             // 
-            TextBox2.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right);
+            TextBox2.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
             TextBox2.BackColor = Color.FromArgb(60, 60, 60);
             TextBox2.BorderStyle = BorderStyle.FixedSingle;
             TextBox2.Font = new Font("Microsoft Sans Serif", 12f);
@@ -83,7 +83,7 @@ namespace ProLoad
             // 
             // TextBox1
             // 
-            TextBox1.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right);
+            TextBox1.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
             TextBox1.BackColor = Color.FromArgb(60, 60, 60);
             TextBox1.BorderStyle = BorderStyle.FixedSingle;
             TextBox1.Font = new Font("Microsoft Sans Serif", 12f);
@@ -96,7 +96,7 @@ namespace ProLoad
             // 
             // Button1
             // 
-            Button1.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right);
+            Button1.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
             Button1.BackColor = Color.FromArgb(50, 50, 50);
             Button1.FlatAppearance.BorderSize = 0;
             Button1.FlatAppearance.MouseDownBackColor = Color.FromArgb(0, 64, 64);
@@ -114,7 +114,7 @@ namespace ProLoad
             // 
             // GroupBox1
             // 
-            GroupBox1.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right);
+            GroupBox1.Anchor = AnchorStyles.Top | AnchorStyles.Left | AnchorStyles.Right;
             GroupBox1.Controls.Add(Labelvid88);
             GroupBox1.Controls.Add(Labelstat);
             GroupBox1.ForeColor = SystemColors.ButtonFace;
@@ -166,7 +166,7 @@ namespace ProLoad
             // 
             // Button2
             // 
-            Button2.Anchor = (AnchorStyles)(AnchorStyles.Top | AnchorStyles.Right);
+            Button2.Anchor = AnchorStyles.Top | AnchorStyles.Right;
             Button2.BackColor = Color.FromArgb(50, 50, 50);
             Button2.FlatAppearance.BorderSize = 0;
             Button2.FlatAppearance.MouseDownBackColor = Color.FromArgb(0, 64, 64);
