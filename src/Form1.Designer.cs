@@ -397,9 +397,8 @@ namespace ProLoad
                 video = YouTube.Default.GetVideo(TextBox1.Text);
                 Labelvid.Text = "Video: " + video.Title.Substring(0, checked((int)Math.Round(video.Title.Length / 2.0))) + " ~ ";
                 int titleLength = 0;
-                string title = video.Title;
                 int index = 0;
-                while (index < title.Length)
+                while (index < video.Title.Length)
                 {
                     titleLength = checked(titleLength + 1);
                     Console.WriteLine(Conversions.ToString(titleLength));
